@@ -105,8 +105,9 @@ Public Class Dictionary
 
     Sub ShowSplash()
 
-        Dim objSplashScreen As New Splash
-        objSplashScreen.ShowDialog()
+        Using objSplashScreen As New Splash
+            objSplashScreen.ShowDialog()
+        End Using
 
     End Sub
 
@@ -126,7 +127,7 @@ Public Class Dictionary
             Dim strExtn As String = Mid(sInfo.Name, InStr(sInfo.Name, ".") + 1, 3)
             If strExtn = "dct" Then
                 ' Drops the last four characters, so "Legal.dct" is listed as "Legal".
-                cmbKosh.Items.Add(Mid(sInfo.Name, 1, Len(sInfo.ToString) - 4))
+                cmbKosh.Items.Add(Mid(sInfo.Name, 1, Len(sInfo.Name) - 4))
             End If
         Next
         If cmbKosh.Items.Count > 0 Then

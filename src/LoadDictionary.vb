@@ -26,6 +26,10 @@ Public Class LoadDictionary
     ''' </summary>
     Public strarrEng As String = "eed1" + Microsoft.VisualBasic.vbCr + ((ChrW(10).ToString)) + strBuilder.ToString.Trim 'store all indic chars in strarray
     Public iCount As Integer
+    ''' <summary>
+    ''' Set by the Excel import before it converts a row.
+    ''' </summary>
+    Public ConvertedString As String
     Private strDictionaryPath As String
     Private strBackupPath As String = AppDomain.CurrentDomain.BaseDirectory & "ParibhashaDict\Backup\"
 
