@@ -14,18 +14,14 @@ Public Class StartTests
                 store.UpdateDict("Legal")
                 File.WriteAllText(Dict & "dpk.txt", "Legal" & vbCrLf)
                 Dim names As String() = Nothing, selected As String = Nothing, status As String = Nothing
-                Dim look As New Windows.Forms.Timer With {.Interval = 100}
-                AddHandler look.Tick, Sub()
-                                          look.Stop()
-                                          Dim form As Dictionary = Application.OpenForms.OfType(Of Dictionary).Single()
-                                          Dim kosh As ComboBox = Part(form, "cmbKosh")
-                                          names = kosh.Items.Cast(Of String).OrderBy(Function(n) n).ToArray()
-                                          selected = kosh.SelectedItem
-                                          status = Part(form, "lbl_Tlsrtipstatus1").Text
-                                          Answers.Enqueue("Yes")
-                                          form.Close()
-                                      End Sub
-                look.Start()
+                WhenOpen(Of Dictionary)(Sub(form)
+                                            Dim kosh As ComboBox = Part(form, "cmbKosh")
+                                            names = kosh.Items.Cast(Of String).OrderBy(Function(n) n).ToArray()
+                                            selected = kosh.SelectedItem
+                                            status = Part(form, "lbl_Tlsrtipstatus1").Text
+                                            Answers.Enqueue("Yes")
+                                            form.Close()
+                                        End Sub)
                 Main.Invoke(Nothing, Nothing)
                 Assert.Equal({"Legal", "Personal"}, names)
                 Assert.Equal("Legal", selected)

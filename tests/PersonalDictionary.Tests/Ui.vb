@@ -98,6 +98,18 @@ Public Module Ui
         control.GetType.GetMethod(onEvent, Flags, Nothing, {args.GetType}, Nothing).Invoke(control, {args})
     End Sub
 
+    ''' <summary>Runs the action once, on the first tick that finds a form of type T open.</summary>
+    Public Sub WhenOpen(Of T As Form)(ByVal action As Action(Of T))
+        Dim look As New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler look.Tick, Sub()
+                                  Dim form As T = Application.OpenForms.OfType(Of T).FirstOrDefault()
+                                  If form Is Nothing OrElse Not form.Visible Then Return
+                                  look.Stop()
+                                  action(form)
+                              End Sub
+        look.Start()
+    End Sub
+
     ''' <summary>A form as Program.Main builds it, shown so that its Load runs.</summary>
     Public Function StartForm() As Dictionary
         Dim form As New Dictionary
