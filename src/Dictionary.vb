@@ -833,9 +833,10 @@ Public Class Dictionary
             If dlgOpenExcelDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
                 strExtn = System.IO.Path.GetExtension(dlgOpenExcelDialog.FileName.ToString)
                 strfilename = dlgOpenExcelDialog.FileName
-                ' Takes the text after the last backslash. For "C:\data\Legal.xls" LastIndexOf
-                ' gives 7, so Mid starts at position 9 and yields "Legal.xls".
-                dictName = Mid(strfilename, strfilename.LastIndexOf("\") + 2, Len(strfilename) - strfilename.LastIndexOf("\"))
+                ' Takes the text after the last path separator ("\" on Windows, "/" elsewhere). For
+                ' "C:\data\Legal.xls" LastIndexOf gives 7, so Mid starts at position 9 and yields
+                ' "Legal.xls".
+                dictName = Mid(strfilename, strfilename.LastIndexOf(Path.DirectorySeparatorChar) + 2, Len(strfilename) - strfilename.LastIndexOf(Path.DirectorySeparatorChar))
                 ' Cuts at the last dot, so "Legal.xls" becomes "Legal", the name the new
                 ' dictionary is saved and listed under.
                 dictName = Mid(dictName, 1, dictName.LastIndexOf("."))

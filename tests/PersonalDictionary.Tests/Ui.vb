@@ -110,6 +110,13 @@ Public Module Ui
         look.Start()
     End Sub
 
+    ''' <summary>Types the English word and presses Enter, as a search starts.</summary>
+    Public Sub Search(ByVal form As Dictionary, ByVal english As String)
+        Dim box As TextBox = Part(form, "txtEnglishWord")
+        box.Text = english
+        Raise(box, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+    End Sub
+
     ''' <summary>A form as Program.Main builds it, shown so that its Load runs.</summary>
     Public Function StartForm() As Dictionary
         Dim form As New Dictionary
