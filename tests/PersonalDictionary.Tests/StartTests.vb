@@ -7,11 +7,7 @@ Public Class StartTests
     <Fact>
     Public Sub StartListsDictionariesAndLoadsTheDefault()
         Run(Sub()
-                Dim store As New LoadDictionary
-                store.LoadFile("Personal")
-                store.InsertRecord("tree", "झाड")
-                store.InsertRecord("water", "पाणी")
-                store.UpdateDict("Legal")
+                Seed("Legal", "tree", "झाड", "water", "पाणी")
                 File.WriteAllText(Dict & "dpk.txt", "Legal" & vbCrLf)
                 Dim names As String() = Nothing, selected As String = Nothing, status As String = Nothing
                 WhenOpen(Of Dictionary)(Sub(form)

@@ -110,6 +110,17 @@ Public Module Ui
         look.Start()
     End Sub
 
+    ''' <summary>Saves a dictionary of English, Marathi pairs through the store.</summary>
+    Public Sub Seed(ByVal name As String, ByVal ParamArray pairs() As String)
+        Dim store As New LoadDictionary
+        store.LoadFile("Personal")
+        store.dtBengali.Clear()
+        For i As Integer = 0 To pairs.Length - 1 Step 2
+            store.InsertRecord(pairs(i), pairs(i + 1))
+        Next
+        store.UpdateDict(name)
+    End Sub
+
     ''' <summary>Types the English word and presses Enter, as a search starts.</summary>
     Public Sub Search(ByVal form As Dictionary, ByVal english As String)
         Dim box As TextBox = Part(form, "txtEnglishWord")
