@@ -68,21 +68,21 @@ Namespace Microsoft.Office.Interop.Excel
     Public Class Worksheet
         Public ReadOnly Property Name As String
         ''' <summary>
-        ''' The block from the first used row and column to the last.
+        ''' The block from the first used row and column to the last used row; a column past a
+        ''' row's end reads as empty.
         ''' </summary>
         Public ReadOnly Property UsedRange As Range
 
         Friend Sub New(ByVal sheetName As String, ByVal rows As List(Of Object()))
             Name = sheetName
             Dim firstRow As Integer = -1, lastRow As Integer = -1
-            Dim firstColumn As Integer = Integer.MaxValue, lastColumn As Integer = -1
+            Dim firstColumn As Integer = Integer.MaxValue
             For row As Integer = 0 To rows.Count - 1
                 For column As Integer = 0 To rows(row).Length - 1
                     If rows(row)(column) IsNot Nothing Then
                         If firstRow < 0 Then firstRow = row
                         lastRow = row
                         firstColumn = Math.Min(firstColumn, column)
-                        lastColumn = Math.Max(lastColumn, column)
                     End If
                 Next
             Next
