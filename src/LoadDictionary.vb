@@ -44,8 +44,8 @@ Public Class LoadDictionary
 
         Try
             dtBengali.Clear()
-            ' Columns and key are added only while flag is True. The edit methods clear it, so a
-            ' later reload reuses the existing columns instead of adding them twice.
+            ' Columns and key are added only while flag is True. Adding them clears it, as the edit
+            ' methods do, so a later reload reuses the existing columns instead of adding them twice.
             If flag = True Then
                 idColumn = dtBengali.Columns.Add("English", GetType(String))
                 dtBengali.Columns.Add("Indic", GetType(String))
@@ -53,12 +53,15 @@ Public Class LoadDictionary
                 ' ConstraintException. DataTable comparisons are case-insensitive by default, so
                 ' terms that differ only in case also count as duplicates.
                 dtBengali.PrimaryKey = New DataColumn() {idColumn}
+                flag = False
             End If
 
             strDictionaryPath = strDictionaryPath & dictName & ".dct"
 
             If File.Exists(strDictionaryPath) Then
                 strarr = File.ReadAllLines(strDictionaryPath, System.Text.Encoding.Default)
+            Else
+                strarr = New String() {}
             End If
 
             'load all indic from .dct file
@@ -161,7 +164,7 @@ Public Class LoadDictionary
 
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(ex.Message)
-            Return 0
+            Return "Null"
         End Try
 
 
@@ -311,26 +314,28 @@ Public Class LoadDictionary
         Try
             Dim iCount As Integer = 0
             Dim arr() As Object
-            Dim sw As New StreamWriter(str, False, System.Text.Encoding.Default)
+            Using sw As New StreamWriter(str, False, System.Text.Encoding.Default)
 
-            strBuilder.Remove(0, strBuilder.Length)
-            For Each row As DataRow In dtBengali.Rows()
-                arr = row.ItemArray
-                strBuilder.AppendLine(arr(0).ToString & "=" & arr(1).ToString)
-            Next
-            ' An empty table writes just "eed1" with no line break. This file is plain text, not
-            ' the encrypted form UpdateDict writes.
-            If strBuilder.ToString.Trim.Length = 0 Then
-                sw.Write("eed1" & strBuilder.ToString.Trim)
+                strBuilder.Remove(0, strBuilder.Length)
+                For Each row As DataRow In dtBengali.Rows()
+                    arr = row.ItemArray
+                    strBuilder.AppendLine(arr(0).ToString & "=" & arr(1).ToString)
+                Next
+                ' An empty table writes just "eed1" with no line break. This file is plain text, not
+                ' the encrypted form UpdateDict writes.
+                If strBuilder.ToString.Trim.Length = 0 Then
+                    sw.Write("eed1" & strBuilder.ToString.Trim)
+                    strBuilder.Remove(0, strBuilder.Length)
+                    sw.Close()
+                    Exit Sub
+                End If
+                sw.WriteLine("eed1" + strBuilder.ToString.Trim)
                 strBuilder.Remove(0, strBuilder.Length)
                 sw.Close()
-                Exit Sub
-            End If
-            sw.WriteLine("eed1" + strBuilder.ToString.Trim)
-            strBuilder.Remove(0, strBuilder.Length)
-            sw.Close()
+            End Using
 
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show("Error occured:" & ex.Message)
         End Try
     End Sub
     Public Sub UpdateDict(ByVal dictName As Object)
@@ -408,7 +413,7 @@ Public Class LoadDictionary
 
             End If
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show("Error occured:" & ex.Message)
         End Try
     End Sub
 

@@ -14,6 +14,7 @@ Public Class StoreTests
 
                 Dim reloaded As New LoadDictionary
                 Assert.Equal(1, reloaded.LoadFile("Personal"))
+                Assert.Equal(1, reloaded.LoadFile("Personal"))
                 Assert.Equal(Meaning, reloaded.ReturnWord("field"))
                 Assert.Equal("Null", reloaded.ReturnWord("meadow"))
                 Assert.True(reloaded.Update("field", "शेत"))
@@ -59,6 +60,8 @@ Public Class StoreTests
                 store.InsertRecord("tree", "झाड")
                 store.WriteTable(store.dtBengali, Dict & "table.txt")
                 Assert.Equal({"eed1tree=" & store.UnicodeToIscii("झाड")}, File.ReadAllLines(Dict & "table.txt"))
+                store.WriteTable(store.dtBengali, Dict & "missing/table.txt")
+                Assert.StartsWith("Error occured:", Assert.Single(Messages))
             End Sub)
     End Sub
 
