@@ -137,9 +137,9 @@ Public Class Dictionary
                 Using dpk As New StreamReader(strDictionaryPath & "dpk.txt")
                     Dim DefltKosh As String = dpk.ReadLine
 
-                    ' FindString does a case-insensitive prefix match and returns -1 when nothing
-                    ' matches. Any index not above 0 falls back to the first item.
-                    DefaultItemIndex = cmbKosh.FindString(Trim(DefltKosh))
+                    ' FindStringExact does a case-insensitive whole-name match and returns -1 when
+                    ' nothing matches. Any index not above 0 falls back to the first item.
+                    DefaultItemIndex = cmbKosh.FindStringExact(Trim(DefltKosh))
                     If DefaultItemIndex > 0 Then
                         cmbKosh.SelectedIndex = DefaultItemIndex
                     Else
@@ -154,8 +154,10 @@ Public Class Dictionary
         End If
 
         btnInsert.Enabled = True
-        ' LoadFile returns the entry count shown in the status bar.
-        iCount = objLoad.LoadFile(cmbKosh.Items.Item(DefaultItemIndex))
+        ' LoadFile returns the entry count shown in the status bar. With no dictionary listed,
+        ' nothing is loaded and the count stays 0.
+        If cmbKosh.Items.Count > 0 Then iCount = objLoad.LoadFile(cmbKosh.Items.Item(DefaultItemIndex))
+        dictName = CStr(cmbKosh.SelectedItem)
         If iCount > 1 Then
             lbl_Tlsrtipstatus1.Text = "Dictionary contains " & iCount & " entries."
         ElseIf iCount = 1 Then
@@ -408,7 +410,7 @@ Public Class Dictionary
     ''' </summary>
     Public Sub UpdateWord()
         objLoad.flag = True
-        strEnglish = txtEnglishWord.Text
+        strEnglish = txtEnglishWord.Text.Trim().ToLower()
         engLength = txtEnglishWord.Text.Trim().Length
 
         strIndic = txtMarathiWord.Text.Trim()
@@ -460,7 +462,7 @@ Public Class Dictionary
 
         Dim res As Integer = CInt(MessageBox.Show("Are you sure you want to delete this word from Personal Dictionary?", "Paribhasha kosh", MessageBoxButtons.YesNo, MessageBoxIcon.Warning))
 
-        strEnglish = txtEnglishWord.Text()
+        strEnglish = txtEnglishWord.Text.Trim().ToLower()
         engLength = txtEnglishWord.Text.Trim().Length
         ' Both values are captured before txtMarathiWord is cleared below, so the check still sees
         ' the meaning that was shown.
@@ -666,8 +668,8 @@ Public Class Dictionary
     End Sub
 
     ''' <summary>
-    ''' File.Copy throws when the target exists, so any file at the chosen path is deleted first.
-    ''' The extension test ignores case.
+    ''' File.Copy throws when the target exists, so any file at the chosen path is deleted first,
+    ''' unless it is the source itself. The extension test ignores case.
     ''' </summary>
     Private Sub btnExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
@@ -685,8 +687,10 @@ Public Class Dictionary
             If SaveDictionary.ShowDialog() = DialogResult.OK Then
                 res = System.IO.Path.GetExtension(SaveDictionary.FileName.ToString)
                 If (System.IO.File.Exists(strSourceFile) And res.ToString.ToLower = ".dct") Then
-                    System.IO.File.Delete(SaveDictionary.FileName)
-                    System.IO.File.Copy(strSourceFile, SaveDictionary.FileName.ToString())
+                    If String.Compare(Path.GetFullPath(SaveDictionary.FileName), Path.GetFullPath(strSourceFile), True) <> 0 Then
+                        System.IO.File.Delete(SaveDictionary.FileName)
+                        System.IO.File.Copy(strSourceFile, SaveDictionary.FileName.ToString())
+                    End If
                     MessageBox.Show("Dictionary Exported Successfully.", "Paribhasha kosh", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
                     MsgBox("Invalid File Name!!! File name should be .DCT extention", vbExclamation, "Paribhasha kosh")
@@ -947,7 +951,7 @@ Public Class Dictionary
                         ' added to the list and selected.
                         objLoad.UpdateDict(dictName)
                         cmbKosh.Items.Add(dictName)
-                        splitindex = cmbKosh.FindString(Trim(dictName))
+                        splitindex = cmbKosh.FindStringExact(Trim(dictName))
                         ' Setting SelectedIndex raises cmbKosh_SelectedIndexChanged, which reloads
                         ' the selected dictionary once flag is set.
                         cmbKosh.SelectedIndex = splitindex
@@ -980,6 +984,8 @@ Public Class Dictionary
             End If
         Catch ex As Exception
             Timer1.Stop()
+            If Excelbook IsNot Nothing Then Excelbook.Close(False, dlgOpenExcelDialog.FileName, Type.Missing)
+            If ExlApp IsNot Nothing Then ExlApp.Quit()
             MsgBox("Import Excel Error:" & ex.Message, MsgBoxStyle.Exclamation, "Paribhasha Kosh")
             btnImportExcel.Enabled = True
             Exit Sub
@@ -1071,7 +1077,7 @@ Public Class Dictionary
     Private Sub cmbKosh_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbKosh.SelectedIndexChanged
         If flag Then
             If objLoad.bDictUpdate Then
-                ' dictName still holds the last name stored by cmbKosh_Click or an import, so that
+                ' dictName holds the name of the dictionary loaded last (or of an import), so that
                 ' is the dictionary the pending changes are saved to.
                 If (MessageBox.Show("Do you want to save these changed in this dictionary " & dictName & "?", "Paribhasha kosh", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes) Then
                     lbl_Tlsrtipstatus1.Text = "Dictionary updating..." & dictName
@@ -1085,6 +1091,7 @@ Public Class Dictionary
             ' Loads the newly selected file, then refreshes the entry count, suggestions and text
             ' boxes.
             iCount = objLoad.LoadFile(cmbKosh.Items.Item(cmbKosh.SelectedIndex))
+            dictName = CStr(cmbKosh.SelectedItem)
             If iCount > 1 Then
                 lbl_Tlsrtipstatus1.Text = "Dictionary contains " & iCount & " entries."
             ElseIf iCount = 1 Then
@@ -1109,6 +1116,7 @@ Public Class Dictionary
     Private Sub PictureBox2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox2.Click
 
         Dim res As Integer
+        If cmbKosh.SelectedIndex < 0 Then Exit Sub
         res = CInt(MessageBox.Show("Do you want to make " & cmbKosh.Items(cmbKosh.SelectedIndex) & " as a default dictionary?", "Paribhasha kosh", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation))
         If res = MsgBoxResult.Yes Then
             Dim sw As New System.IO.StreamWriter(strDictionaryPath & "dpk.txt")

@@ -71,6 +71,10 @@ Public Class FormTests
                     Search(form, "tree")
                     Part(form, "btnUpdate").PerformClick()
                     Assert.Equal({"Word Updated in Personal Dictionary.", "Word already present in Personal Dictionary."}, Messages)
+                    Search(form, " Tree ")
+                    Part(form, "txtMarathiWord").Text = "झाड"
+                    Part(form, "btnUpdate").PerformClick()
+                    Assert.Equal("झाड", Stored(form, "tree"))
                 End Using
             End Sub)
     End Sub
@@ -84,7 +88,7 @@ Public Class FormTests
                     Answers.Enqueue("No")
                     Part(form, "btnDelete").PerformClick()
                     Assert.Equal("झाड", Stored(form, "tree"))
-                    Search(form, "tree")
+                    Search(form, " Tree ")
                     Answers.Enqueue("Yes")
                     Part(form, "btnDelete").PerformClick()
                     Assert.Equal("Null", Stored(form, "tree"))
@@ -121,9 +125,15 @@ Public Class FormTests
                     Assert.Equal("Do you want to save these changed in this dictionary Personal?", Messages.Last())
                     Assert.Equal("Dictionary contains 3 entries.", Text(form, "lbl_Tlsrtipstatus1"))
                     Assert.Equal("न्यायालय", Stored(form, "court"))
+                    Type(form, "river", "नदी")
+                    Part(form, "btnInsert").PerformClick()
+                    Answers.Enqueue("Yes")
+                    kosh.SelectedItem = "Personal"
+                    Assert.Equal("Do you want to save these changed in this dictionary Legal?", Messages.Last())
                 End Using
                 Dim personal As New LoadDictionary
                 Assert.Equal(1, personal.LoadFile("Personal"))
+                Assert.Equal(4, New LoadDictionary().LoadFile("Legal"))
             End Sub)
     End Sub
 

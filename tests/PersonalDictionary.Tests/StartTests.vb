@@ -27,6 +27,20 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub StartWithNoKoshShowsAnEmptyDictionary()
+        Run(Sub()
+                File.Delete(Dict & "Personal.dct")
+                ' Where the load fails, the window closes and asks to exit.
+                Answers.Enqueue("Yes")
+                Using form As Dictionary = StartForm()
+                    Assert.Equal("Dictionary is empty.", Part(form, "lbl_Tlsrtipstatus1").Text)
+                    Raise(Part(form, "PictureBox2"), "OnClick", EventArgs.Empty)
+                    Assert.Empty(Messages)
+                End Using
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub StartRefusedWithoutFrameworkKeys()
         Dim registry As String = Environment.GetEnvironmentVariable("MONO_REGISTRY_PATH")
         Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName)
