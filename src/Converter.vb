@@ -29,7 +29,7 @@ Public Class Converter
     ''' The script "DV" is Devanagari, ISCII code page 57002, the only one the dictionary uses.
     ''' Chars above 255 were kept as they are by Uni2Iscii and pass through.
     ''' </summary>
-    Public Function Isii2Uni(ByVal strIscii As String, ByVal strScript As String) As String
+    Public Function Iscii2Uni(ByVal strIscii As String, ByVal strScript As String) As String
         Dim result As New StringBuilder
         Dim bytes As New List(Of Byte)
         For Each ch As Char In strIscii

@@ -158,7 +158,7 @@ Public Class LoadDictionary
             If retStr.Length = 0 Then Return "Null"
 
             Dim builder As New StringBuilder((retStr.Length * 4))
-            Dim str As String = Me.objConverter.Isii2Uni(retStr, "DV")
+            Dim str As String = Me.objConverter.Iscii2Uni(retStr, "DV")
             str = str.Replace("$", "'")
             Return str
 
