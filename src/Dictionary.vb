@@ -506,15 +506,15 @@ Public Class Dictionary
     End Sub
 
     ''' <summary>
-    ''' Rebuilds the English suggestions from the first column of objLoad.dtBengali. It runs after
+    ''' Rebuilds the English suggestions from the first column of objLoad.dtWordList. It runs after
     ''' every insert, update, delete or load, so suggestions match the loaded dictionary. Terms
     ''' added with Enter are discarded.
     ''' </summary>
     Private Sub UpdateDDNList()
         lst.Clear()
         lstr.Clear()
-        iCount = objLoad.dtBengali.Rows.Count()
-        For Each i As DataRow In objLoad.dtBengali.Rows
+        iCount = objLoad.dtWordList.Rows.Count()
+        For Each i As DataRow In objLoad.dtWordList.Rows
             If Not i Is Nothing Then
                 lst.Add(i(0).ToString.Trim)
             End If
@@ -908,7 +908,7 @@ Public Class Dictionary
                         Application.DoEvents()
                     Else
 
-                        objLoad.dtBengali.Clear()
+                        objLoad.dtWordList.Clear()
 
                         existingMarathiWord = objLoad.ReturnWord(strEnglish)
                         ' A term that held an apostrophe now contains "$", which isEnglish

@@ -13,7 +13,7 @@ Public Class LoadDictionary
     Dim enc As New System.Text.UTF8Encoding
     Dim encryptor As System.Security.Cryptography.ICryptoTransform
     Dim decryptor As System.Security.Cryptography.ICryptoTransform
-    Public dtBengali As New DataTable("tblWordList")
+    Public dtWordList As New DataTable("tblWordList")
     Dim strBuilder As New StringBuilder
     Public flag As Boolean = True
     Public bDictUpdate As Boolean = False
@@ -43,16 +43,16 @@ Public Class LoadDictionary
         strDictionaryPath = AppDomain.CurrentDomain.BaseDirectory & "ParibhashaDict\"
 
         Try
-            dtBengali.Clear()
+            dtWordList.Clear()
             ' Columns and key are added only while flag is True. Adding them clears it, as the edit
             ' methods do, so a later reload reuses the existing columns instead of adding them twice.
             If flag = True Then
-                idColumn = dtBengali.Columns.Add("English", GetType(String))
-                dtBengali.Columns.Add("Indic", GetType(String))
+                idColumn = dtWordList.Columns.Add("English", GetType(String))
+                dtWordList.Columns.Add("Indic", GetType(String))
                 ' English is the primary key, so a duplicate English term makes Rows.Add throw a
                 ' ConstraintException. DataTable comparisons are case-insensitive by default, so
                 ' terms that differ only in case also count as duplicates.
-                dtBengali.PrimaryKey = New DataColumn() {idColumn}
+                dtWordList.PrimaryKey = New DataColumn() {idColumn}
                 flag = False
             End If
 
@@ -89,10 +89,10 @@ Public Class LoadDictionary
                         ' Each entry needs an "=", otherwise arr(1) throws and the whole load ends
                         ' in the error message. Text after a second "=" is dropped.
                         arr = Split(strEng, "=")
-                        dtBengali.Rows.Add(arr(0).ToString.Trim, arr(1).ToString.Trim)
+                        dtWordList.Rows.Add(arr(0).ToString.Trim, arr(1).ToString.Trim)
                     End If
                 Next
-                iCount = dtBengali.Rows.Count
+                iCount = dtWordList.Rows.Count
                 Return iCount
             End If
 
@@ -146,7 +146,7 @@ Public Class LoadDictionary
 
         Try
 
-            Row = dtBengali.Rows.Find(searchStr)
+            Row = dtWordList.Rows.Find(searchStr)
             If Not Row Is Nothing Then
                 retStr = Row("Indic").ToString
             Else
@@ -169,12 +169,12 @@ Public Class LoadDictionary
 
 
     End Function
-    Public Function InsertRecord(ByVal strEng As String, ByVal strBengali As String) As Boolean
+    Public Function InsertRecord(ByVal strEng As String, ByVal strIndic As String) As Boolean
         Try
             ' Indic text is stored in ISCII form, and ReturnWord converts it back to Unicode. The
             ' English term is lowercased and trimmed before it becomes the key.
-            strBengali = UnicodeToIscii(strBengali)
-            dtBengali.Rows.Add(strEng.Trim.ToLower, strBengali.Trim)
+            strIndic = UnicodeToIscii(strIndic)
+            dtWordList.Rows.Add(strEng.Trim.ToLower, strIndic.Trim)
             flag = False
             bDictUpdate = True
             Return True
@@ -261,16 +261,16 @@ Public Class LoadDictionary
             For index As Integer = 0 To strImport.Length - 2
 
                 arr = Split(strImport(index), "=")
-                Row = dtBengali.Rows.Find(arr(0).ToString.Trim)
+                Row = dtWordList.Rows.Find(arr(0).ToString.Trim)
                 If Row Is Nothing Then
                     ' Unlike InsertRecord, imported terms are not lowercased and the Indic text is
                     ' not passed through UnicodeToIscii.
-                    dtBengali.Rows.Add(arr(0).ToString.Trim, arr(1).ToString.Trim)
+                    dtWordList.Rows.Add(arr(0).ToString.Trim, arr(1).ToString.Trim)
                 End If
 
             Next
 
-            dtBengali.AcceptChanges()
+            dtWordList.AcceptChanges()
             flag = False
             Return True
 
@@ -287,7 +287,7 @@ Public Class LoadDictionary
         Try
 
 
-            For Each rows As Data.DataRow In dtBengali.Rows
+            For Each rows As Data.DataRow In dtWordList.Rows
                 If rows.Item(0).ToString.ToLower = strEng.ToString.ToLower Then
                     ' A row that was never accepted is removed from the collection by Delete at
                     ' once, so the loop must stop right after. An accepted row is only marked
@@ -299,7 +299,7 @@ Public Class LoadDictionary
             Next
             ' When no row matches, the function falls through and returns False.
             If blnFlag = True Then
-                dtBengali.AcceptChanges()
+                dtWordList.AcceptChanges()
                 flag = False
                 bDictUpdate = True
                 Return True
@@ -317,7 +317,7 @@ Public Class LoadDictionary
             Using sw As New StreamWriter(str, False, System.Text.Encoding.Default)
 
                 strBuilder.Remove(0, strBuilder.Length)
-                For Each row As DataRow In dtBengali.Rows()
+                For Each row As DataRow In dtWordList.Rows()
                     arr = row.ItemArray
                     strBuilder.AppendLine(arr(0).ToString & "=" & arr(1).ToString)
                 Next
@@ -343,7 +343,7 @@ Public Class LoadDictionary
         strDictionaryPath = AppDomain.CurrentDomain.BaseDirectory & "ParibhashaDict\"
         Dim str As String = "eed1" + Microsoft.VisualBasic.vbCr + ((ChrW(10).ToString))
         Dim sw As StreamWriter
-        For Each row As Data.DataRow In dtBengali.Rows          'get all words into str
+        For Each row As Data.DataRow In dtWordList.Rows          'get all words into str
 
             If Not row Is Nothing Then
                 ' This is the layout LoadFile parses: "eed1" + CRLF, then each entry followed by
@@ -368,14 +368,14 @@ Public Class LoadDictionary
         'method for updating single word in the dictionary
         Dim Row As Data.DataRow
         ' The lookup uses the lowercased term, matching how InsertRecord stores keys.
-        Row = dtBengali.Rows.Find(strEng.ToLower.ToString)
+        Row = dtWordList.Rows.Find(strEng.ToLower.ToString)
 
         If Not Row Is Nothing Then
 
             ' The replacement is stored in ISCII, the form ReturnWord converts from.
             strRep = UnicodeToIscii(strRep)
             Row("Indic") = strRep.ToString
-            dtBengali.AcceptChanges()
+            dtWordList.AcceptChanges()
             flag = False
             bDictUpdate = True
 
@@ -386,9 +386,9 @@ Public Class LoadDictionary
             Return False
         End If
     End Function
-    Public Function UnicodeToIscii(ByVal strBengali As String) As String
-        strBengali = objConverter.Uni2Iscii(strBengali)
-        Return strBengali
+    Public Function UnicodeToIscii(ByVal strIndic As String) As String
+        strIndic = objConverter.Uni2Iscii(strIndic)
+        Return strIndic
     End Function
     Public Sub Createbackup(ByVal dictName As Object)
         strDictionaryPath = AppDomain.CurrentDomain.BaseDirectory & "ParibhashaDict\"

@@ -58,9 +58,9 @@ Public Class StoreTests
                 Dim store As New LoadDictionary
                 store.LoadFile("Personal")
                 store.InsertRecord("tree", "झाड")
-                store.WriteTable(store.dtBengali, Dict & "table.txt")
+                store.WriteTable(store.dtWordList, Dict & "table.txt")
                 Assert.Equal({"eed1tree=" & store.UnicodeToIscii("झाड")}, File.ReadAllLines(Dict & "table.txt"))
-                store.WriteTable(store.dtBengali, Dict & "missing/table.txt")
+                store.WriteTable(store.dtWordList, Dict & "missing/table.txt")
                 Assert.StartsWith("Error occured:", Assert.Single(Messages))
             End Sub)
     End Sub

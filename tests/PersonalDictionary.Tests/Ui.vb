@@ -114,7 +114,7 @@ Public Module Ui
     Public Sub Seed(ByVal name As String, ByVal ParamArray pairs() As String)
         Dim store As New LoadDictionary
         store.LoadFile("Personal")
-        store.dtBengali.Clear()
+        store.dtWordList.Clear()
         For i As Integer = 0 To pairs.Length - 1 Step 2
             store.InsertRecord(pairs(i), pairs(i + 1))
         Next
