@@ -25,7 +25,7 @@ Partial Class Dictionary
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Dictionary))
         Me.dictDataSet = New System.Data.DataSet
-        Me.lbl_Tlsrtipstatus = New System.Windows.Forms.ToolStripStatusLabel
+        Me.lbl_ToolStripStatus = New System.Windows.Forms.ToolStripStatusLabel
         Me.txtEnglishWord = New System.Windows.Forms.TextBox
         Me.txtMarathiWord = New System.Windows.Forms.TextBox
         Me.btnDelete = New System.Windows.Forms.Button
@@ -40,7 +40,7 @@ Partial Class Dictionary
         Me.PictureBox2 = New System.Windows.Forms.PictureBox
         Me.btnCopy = New System.Windows.Forms.Button
         Me.StatusStrip1 = New System.Windows.Forms.StatusStrip
-        Me.lbl_Tlsrtipstatus1 = New System.Windows.Forms.ToolStripStatusLabel
+        Me.lbl_ToolStripStatus1 = New System.Windows.Forms.ToolStripStatusLabel
         Me.GroupBox4 = New System.Windows.Forms.GroupBox
         Me.cmbKosh = New System.Windows.Forms.ComboBox
         Me.Label3 = New System.Windows.Forms.Label
@@ -71,11 +71,11 @@ Partial Class Dictionary
         '
         Me.dictDataSet.DataSetName = "NewDataSet"
         '
-        'lbl_Tlsrtipstatus
+        'lbl_ToolStripStatus
         '
-        Me.lbl_Tlsrtipstatus.BackColor = System.Drawing.Color.Transparent
-        Me.lbl_Tlsrtipstatus.Name = "lbl_Tlsrtipstatus"
-        Me.lbl_Tlsrtipstatus.Size = New System.Drawing.Size(0, 17)
+        Me.lbl_ToolStripStatus.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_ToolStripStatus.Name = "lbl_ToolStripStatus"
+        Me.lbl_ToolStripStatus.Size = New System.Drawing.Size(0, 17)
         '
         'txtEnglishWord
         '
@@ -228,20 +228,20 @@ Partial Class Dictionary
         '
         'StatusStrip1
         '
-        Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.lbl_Tlsrtipstatus1})
+        Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.lbl_ToolStripStatus1})
         Me.StatusStrip1.Location = New System.Drawing.Point(0, 307)
         Me.StatusStrip1.Name = "StatusStrip1"
         Me.StatusStrip1.Size = New System.Drawing.Size(709, 22)
         Me.StatusStrip1.TabIndex = 2
         Me.StatusStrip1.Text = "StatusStrip1"
         '
-        'lbl_Tlsrtipstatus1
+        'lbl_ToolStripStatus1
         '
-        Me.lbl_Tlsrtipstatus1.BackColor = System.Drawing.Color.Transparent
-        Me.lbl_Tlsrtipstatus1.ImageTransparentColor = System.Drawing.Color.Transparent
-        Me.lbl_Tlsrtipstatus1.LinkColor = System.Drawing.Color.Transparent
-        Me.lbl_Tlsrtipstatus1.Name = "lbl_Tlsrtipstatus1"
-        Me.lbl_Tlsrtipstatus1.Size = New System.Drawing.Size(0, 17)
+        Me.lbl_ToolStripStatus1.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_ToolStripStatus1.ImageTransparentColor = System.Drawing.Color.Transparent
+        Me.lbl_ToolStripStatus1.LinkColor = System.Drawing.Color.Transparent
+        Me.lbl_ToolStripStatus1.Name = "lbl_ToolStripStatus1"
+        Me.lbl_ToolStripStatus1.Size = New System.Drawing.Size(0, 17)
         '
         'GroupBox4
         '
@@ -431,7 +431,7 @@ Partial Class Dictionary
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents lbl_Tlsrtipstatus As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_ToolStripStatus As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents txtEnglishWord As System.Windows.Forms.TextBox
     Friend WithEvents txtMarathiWord As System.Windows.Forms.TextBox
     Friend WithEvents btnDelete As System.Windows.Forms.Button
@@ -450,7 +450,7 @@ Partial Class Dictionary
     Private WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Private WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
-    Friend WithEvents lbl_Tlsrtipstatus1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_ToolStripStatus1 As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents dlgOpenExcelDialog As System.Windows.Forms.OpenFileDialog
     Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
     Friend WithEvents Timer1 As System.Windows.Forms.Timer

@@ -159,11 +159,11 @@ Public Class Dictionary
         If cmbKosh.Items.Count > 0 Then iCount = objLoad.LoadFile(cmbKosh.Items.Item(DefaultItemIndex))
         dictName = CStr(cmbKosh.SelectedItem)
         If iCount > 1 Then
-            lbl_Tlsrtipstatus1.Text = "Dictionary contains " & iCount & " entries."
+            lbl_ToolStripStatus1.Text = "Dictionary contains " & iCount & " entries."
         ElseIf iCount = 1 Then
-            lbl_Tlsrtipstatus1.Text = "Dictionary contains " & iCount & " entry."
+            lbl_ToolStripStatus1.Text = "Dictionary contains " & iCount & " entry."
         Else
-            lbl_Tlsrtipstatus1.Text = "Dictionary is empty."
+            lbl_ToolStripStatus1.Text = "Dictionary is empty."
         End If
 
         UpdateDDNList()
@@ -212,7 +212,7 @@ Public Class Dictionary
                        (letter >= ","c And letter <= ";"c) Or letter = "_"c Or _
                        letter = ControlChars.Back Or letter = ControlChars.Cr Or letter = Chr(22) Or letter = Chr(24) Or letter = Chr(3) Or _
                          (letter >= "0"c And letter <= "9"c) Then
-                lbl_Tlsrtipstatus1.Text = ""
+                lbl_ToolStripStatus1.Text = ""
             Else
                 isInvalid = True
                 MessageBox.Show("Only English characters are allowed in english word text box.", "Paribhasha kosh", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -233,7 +233,7 @@ Public Class Dictionary
                        (chars(index) >= ","c And chars(index) <= ";"c) Or chars(index) = "_"c Or _
                        chars(index) = ControlChars.Back Or chars(index) = ControlChars.Cr Or chars(index) = Chr(22) Or chars(index) = Chr(24) Or chars(index) = Chr(3) Or _
                          (letter >= "0"c And letter <= "9"c) Then
-                lbl_Tlsrtipstatus1.Text = ""
+                lbl_ToolStripStatus1.Text = ""
             Else
                 isInvalid = True
                 MessageBox.Show("Only Devanagari Unicode characters are allowed in Marathi word text box.", "Paribhasha kosh", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -269,7 +269,7 @@ Public Class Dictionary
                        (letter >= ","c And letter <= ";"c) Or letter = "_"c Or _
                        letter = ControlChars.Back Or letter = ControlChars.Cr Or letter = Chr(22) Or letter = Chr(24) Or letter = Chr(3) Or _
                          (letter >= "0"c And letter <= "9"c) Then
-                lbl_Tlsrtipstatus1.Text = ""
+                lbl_ToolStripStatus1.Text = ""
             Else
                 isInvalid = True
                 MessageBox.Show("Only English characters are allowed in english word text box.", "Paribhasha kosh", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -290,7 +290,7 @@ Public Class Dictionary
                        (chars(index) >= ","c And chars(index) <= ";"c) Or chars(index) = "_"c Or _
                        chars(index) = ControlChars.Back Or chars(index) = ControlChars.Cr Or chars(index) = Chr(22) Or chars(index) = Chr(24) Or chars(index) = Chr(3) Or _
                          (letter >= "0"c And letter <= "9"c) Then
-                lbl_Tlsrtipstatus1.Text = ""
+                lbl_ToolStripStatus1.Text = ""
             Else
                 isInvalid = True
                 MessageBox.Show("Only Devanagari Unicode characters are allowed in Marathi word text box.", "Paribhasha kosh", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -332,7 +332,7 @@ Public Class Dictionary
                     MessageBox.Show("No Match Found...", "Paribhasha kosh", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 Else
-                    lbl_Tlsrtipstatus1.Text = "Word Found."
+                    lbl_ToolStripStatus1.Text = "Word Found."
                     btnInsert.Enabled = False
                     btnDelete.Enabled = True
                     btnUpdate.Enabled = True
@@ -604,7 +604,7 @@ Public Class Dictionary
                    letter = " "c Or letter = "("c Or letter = ")"c Or _
                    (letter >= ","c And letter <= ";"c) Or letter = "_"c Or _
                    letter = ControlChars.Back Or letter = ControlChars.Cr Or letter = Chr(22) Or letter = Chr(24) Or letter = Chr(3) Then
-            lbl_Tlsrtipstatus1.Text = ""
+            lbl_ToolStripStatus1.Text = ""
         Else
             e.Handled = True
             MessageBox.Show("Only Devanagari Unicode characters are allowed.", "Paribhasha kosh", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -647,7 +647,7 @@ Public Class Dictionary
                    letter = " "c Or letter = "("c Or letter = ")"c Or _
                    (letter >= ","c And letter <= ";"c) Or letter = "_"c Or _
                    letter = ControlChars.Back Or letter = ControlChars.Cr Or letter = Chr(22) Or letter = Chr(24) Or letter = Chr(3) Then
-            lbl_Tlsrtipstatus1.Text = ""
+            lbl_ToolStripStatus1.Text = ""
         Else
             e.Handled = True
             MessageBox.Show("Only English characters are allowed.", "Paribhasha kosh", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -775,19 +775,19 @@ Public Class Dictionary
         Try
             ProgressBar1.Increment(1)
             If (ProgressBar1.Value <= ((totalImportRecord * 5) / 100)) Then
-                lbl_Tlsrtipstatus1.Text = " "
+                lbl_ToolStripStatus1.Text = " "
             End If
             If (ProgressBar1.Value >= ((totalImportRecord * 5) / 100)) And (ProgressBar1.Value <= ((totalImportRecord * 75) / 100)) Then
-                lbl_Tlsrtipstatus1.Text = ""
+                lbl_ToolStripStatus1.Text = ""
             End If
             If (ProgressBar1.Value >= ((totalImportRecord * 75) / 100)) And _
                 (ProgressBar1.Value < ProgressBar1.Maximum) Then
-                lbl_Tlsrtipstatus1.Text = ""
+                lbl_ToolStripStatus1.Text = ""
             End If
             If ProgressBar1.Value = ProgressBar1.Maximum Then
                 Timer1.Stop()
                 MsgBox("Data Import Completed...", MsgBoxStyle.OkOnly, "Paribhasha kosh")
-                lbl_Tlsrtipstatus1.Text = "Total " & objLoad.iCount & "records updated... "
+                lbl_ToolStripStatus1.Text = "Total " & objLoad.iCount & "records updated... "
                 btnImportExcel.Enabled = True
                 ProgressBar1.Visible = False
             End If
@@ -904,7 +904,7 @@ Public Class Dictionary
                     ' "=" is refused because each stored entry is written as English=Marathi. In
                     ' VB, comparing a String with Nothing is also true for an empty string.
                     If strEnglish.Contains("=") Or strEnglish = Nothing Or lngEngLength = 0 Or strIndic.Contains("=") Or strIndic = Nothing Or lngMarLength = 0 Then
-                        lbl_Tlsrtipstatus1.Text = "Some invalid Entry found in excel file.        Processing..."
+                        lbl_ToolStripStatus1.Text = "Some invalid Entry found in excel file.        Processing..."
                         Application.DoEvents()
                     Else
 
@@ -925,14 +925,14 @@ Public Class Dictionary
                                 ' ending in CR LF, with both sides trimmed.
                                 strTemp = strTemp & strEnglish.Trim & "=" & strIndic.Trim & vbCr & Chr(10).ToString
                                 iCnt = iCnt + 1
-                                lbl_Tlsrtipstatus1.ForeColor = Color.Blue
+                                lbl_ToolStripStatus1.ForeColor = Color.Blue
                             ElseIf (existingMarathiWord.Trim <> strIndic.Trim And strIndic.Trim <> Nothing) Then
                                 retValue = objLoad.Update(strEnglish, existingMarathiWord & "," & strIndic.Trim)
                             End If
 
 
                         Else
-                            lbl_Tlsrtipstatus1.Text = "Not a unicode string.        Processing..."
+                            lbl_ToolStripStatus1.Text = "Not a unicode string.        Processing..."
                             ' Rejected rows are kept with " = " between the pair for the log. The
                             ' status text is the only sign of them during the loop.
                             strNonUnicode = strNonUnicode & strEnglish & " = " & strIndic & vbCr & Chr(10).ToString
@@ -955,12 +955,12 @@ Public Class Dictionary
                         ' Setting SelectedIndex raises cmbKosh_SelectedIndexChanged, which reloads
                         ' the selected dictionary once flag is set.
                         cmbKosh.SelectedIndex = splitindex
-                        lbl_Tlsrtipstatus1.Text = "Data import from excel completed successfully!!!"
+                        lbl_ToolStripStatus1.Text = "Data import from excel completed successfully!!!"
                         UpdateDDNList()
-                        lbl_Tlsrtipstatus1.Text = "Total Record :" & iCnt & " added in dictionary"
+                        lbl_ToolStripStatus1.Text = "Total Record :" & iCnt & " added in dictionary"
                     End If
                 Else
-                    lbl_Tlsrtipstatus1.Text = "No record updated....        Processing done!"
+                    lbl_ToolStripStatus1.Text = "No record updated....        Processing done!"
                 End If
 
                 ' Non_Unicode fills mydocpath with the Documents folder, so the message below must
@@ -1080,10 +1080,10 @@ Public Class Dictionary
                 ' dictName holds the name of the dictionary loaded last (or of an import), so that
                 ' is the dictionary the pending changes are saved to.
                 If (MessageBox.Show("Do you want to save these changed in this dictionary " & dictName & "?", "Paribhasha kosh", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes) Then
-                    lbl_Tlsrtipstatus1.Text = "Dictionary updating..." & dictName
+                    lbl_ToolStripStatus1.Text = "Dictionary updating..." & dictName
                     objLoad.UpdateDict(dictName)
                     objLoad.bDictUpdate = False
-                    lbl_Tlsrtipstatus1.Text = "Dictionary updated..." & dictName
+                    lbl_ToolStripStatus1.Text = "Dictionary updated..." & dictName
                 End If
             End If
             objLoad.flag = False
@@ -1093,11 +1093,11 @@ Public Class Dictionary
             iCount = objLoad.LoadFile(cmbKosh.Items.Item(cmbKosh.SelectedIndex))
             dictName = CStr(cmbKosh.SelectedItem)
             If iCount > 1 Then
-                lbl_Tlsrtipstatus1.Text = "Dictionary contains " & iCount & " entries."
+                lbl_ToolStripStatus1.Text = "Dictionary contains " & iCount & " entries."
             ElseIf iCount = 1 Then
-                lbl_Tlsrtipstatus1.Text = "Dictionary contains " & iCount & " entry."
+                lbl_ToolStripStatus1.Text = "Dictionary contains " & iCount & " entry."
             Else
-                lbl_Tlsrtipstatus1.Text = "Dictionary is empty."
+                lbl_ToolStripStatus1.Text = "Dictionary is empty."
             End If
             UpdateDDNList()
             ' Reuses the Clear handler to empty both boxes and return the buttons to the add

@@ -22,7 +22,7 @@ Public Class FormTests
                 Using form As Dictionary = StartForm()
                     Search(form, "Tree")
                     Assert.Equal("झाड", Text(form, "txtMarathiWord"))
-                    Assert.Equal("Word Found.", Text(form, "lbl_Tlsrtipstatus1"))
+                    Assert.Equal("Word Found.", Text(form, "lbl_ToolStripStatus1"))
                     Assert.True(Part(form, "btnDelete").Enabled And Part(form, "btnUpdate").Enabled)
                     Search(form, "stone")
                     Search(form, "a=b")
@@ -123,7 +123,7 @@ Public Class FormTests
                     Answers.Enqueue("Yes")
                     kosh.SelectedItem = "Legal"
                     Assert.Equal("Do you want to save these changed in this dictionary Personal?", Messages.Last())
-                    Assert.Equal("Dictionary contains 3 entries.", Text(form, "lbl_Tlsrtipstatus1"))
+                    Assert.Equal("Dictionary contains 3 entries.", Text(form, "lbl_ToolStripStatus1"))
                     Assert.Equal("न्यायालय", Stored(form, "court"))
                     Type(form, "river", "नदी")
                     Part(form, "btnInsert").PerformClick()

@@ -18,7 +18,7 @@ Public Class ImportTests
                     Import(form, Path.Combine(Fixtures, "Legal.xlsx"))
                     Dim kosh As ComboBox = Part(form, "cmbKosh")
                     Assert.Equal("Legal", kosh.SelectedItem)
-                    Assert.Equal("Total Record :2 added in dictionary", Part(form, "lbl_Tlsrtipstatus1").Text)
+                    Assert.Equal("Total Record :2 added in dictionary", Part(form, "lbl_ToolStripStatus1").Text)
                     Assert.Single(Messages, Function(m) m.Contains("LOG_NonUnicode.txt"))
                     Assert.Contains("tree = গাছ", File.ReadAllText(log))
 
@@ -38,7 +38,7 @@ Public Class ImportTests
                     Dim kosh As ComboBox = Part(form, "cmbKosh")
                     Raise(kosh, "OnClick", EventArgs.Empty)
                     kosh.SelectedItem = "Geography"
-                    Assert.Equal("Dictionary contains 2 entries.", Part(form, "lbl_Tlsrtipstatus1").Text)
+                    Assert.Equal("Dictionary contains 2 entries.", Part(form, "lbl_ToolStripStatus1").Text)
                     Search(form, "mountain")
                     Assert.Equal("पर्वत", Part(form, "txtMarathiWord").Text)
                 End Using

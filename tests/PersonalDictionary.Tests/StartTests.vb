@@ -14,7 +14,7 @@ Public Class StartTests
                                             Dim kosh As ComboBox = Part(form, "cmbKosh")
                                             names = kosh.Items.Cast(Of String).OrderBy(Function(n) n).ToArray()
                                             selected = kosh.SelectedItem
-                                            status = Part(form, "lbl_Tlsrtipstatus1").Text
+                                            status = Part(form, "lbl_ToolStripStatus1").Text
                                             Answers.Enqueue("Yes")
                                             form.Close()
                                         End Sub)
@@ -33,7 +33,7 @@ Public Class StartTests
                 ' Where the load fails, the window closes and asks to exit.
                 Answers.Enqueue("Yes")
                 Using form As Dictionary = StartForm()
-                    Assert.Equal("Dictionary is empty.", Part(form, "lbl_Tlsrtipstatus1").Text)
+                    Assert.Equal("Dictionary is empty.", Part(form, "lbl_ToolStripStatus1").Text)
                     Raise(Part(form, "PictureBox2"), "OnClick", EventArgs.Empty)
                     Assert.Empty(Messages)
                 End Using
