@@ -191,8 +191,8 @@ Public Class Dictionary
         Const MARATHI_UNICODE_EndNUMBER As Char = ChrW(2431)
         ' Code points 2304 to 2431 are the 128-character block accepted as Marathi text.
         Const MARATHI_UNICODE_StartNUMBER As Char = ChrW(2304)
-        Const MARATHI_UNICODE_Start_NUMBER As Char = ChrW(2404)
-        Const MARATHI_UNICODE_End_NUMBER As Char = ChrW(2405)
+        Const MARATHI_UNICODE_DANDA As Char = ChrW(2404)
+        Const MARATHI_UNICODE_DOUBLE_DANDA As Char = ChrW(2405)
 
         Dim letter As Char
 
@@ -227,7 +227,7 @@ Public Class Dictionary
             'This condition checks for MARATHI_UNICODE characters, delimeters and numbers
             If (chars(index) >= MARATHI_UNICODE_StartNUMBER And chars(index) <= MARATHI_UNICODE_EndNUMBER) Or _
                        (chars(index) >= ChrW(8204) And chars(index) <= ChrW(8205)) Or _
-                       (chars(index) >= MARATHI_UNICODE_Start_NUMBER And chars(index) <= MARATHI_UNICODE_End_NUMBER) Or _
+                       (chars(index) >= MARATHI_UNICODE_DANDA And chars(index) <= MARATHI_UNICODE_DOUBLE_DANDA) Or _
                        chars(index) = ChrW(8377) Or chars(index) = ChrW(700) Or _
                        chars(index) = " "c Or chars(index) = "("c Or chars(index) = ")"c Or _
                        (chars(index) >= ","c And chars(index) <= ";"c) Or chars(index) = "_"c Or _
@@ -253,8 +253,8 @@ Public Class Dictionary
     Private Sub btnUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpdate.Click
         Const MARATHI_UNICODE_EndNUMBER As Char = ChrW(2431)
         Const MARATHI_UNICODE_StartNUMBER As Char = ChrW(2304)
-        Const MARATHI_UNICODE_Start_NUMBER As Char = ChrW(2404)
-        Const MARATHI_UNICODE_End_NUMBER As Char = ChrW(2405)
+        Const MARATHI_UNICODE_DANDA As Char = ChrW(2404)
+        Const MARATHI_UNICODE_DOUBLE_DANDA As Char = ChrW(2405)
 
         Dim letter As Char
 
@@ -284,7 +284,7 @@ Public Class Dictionary
             'This condition checks for MARATHI_UNICODE characters, delimeters and numbers
             If (chars(index) >= MARATHI_UNICODE_StartNUMBER And chars(index) <= MARATHI_UNICODE_EndNUMBER) Or _
                        (chars(index) >= ChrW(8204) And chars(index) <= ChrW(8205)) Or _
-                       (chars(index) >= MARATHI_UNICODE_Start_NUMBER And chars(index) <= MARATHI_UNICODE_End_NUMBER) Or _
+                       (chars(index) >= MARATHI_UNICODE_DANDA And chars(index) <= MARATHI_UNICODE_DOUBLE_DANDA) Or _
                        chars(index) = ChrW(8377) Or chars(index) = ChrW(700) Or _
                        chars(index) = " "c Or chars(index) = "("c Or chars(index) = ")"c Or _
                        (chars(index) >= ","c And chars(index) <= ";"c) Or chars(index) = "_"c Or _
@@ -591,15 +591,15 @@ Public Class Dictionary
 
         Const MARATHI_UNICODE_EndNUMBER As Char = ChrW(2431)
         Const MARATHI_UNICODE_StartNUMBER As Char = ChrW(2304)
-        Const MARATHI_UNICODE_Start_NUMBER As Char = ChrW(2404)
-        Const MARATHI_UNICODE_End_NUMBER As Char = ChrW(2405)
+        Const MARATHI_UNICODE_DANDA As Char = ChrW(2404)
+        Const MARATHI_UNICODE_DOUBLE_DANDA As Char = ChrW(2405)
         Dim letter As Char
         letter = e.KeyChar
 
         'This condition checks for MARATHI_UNICODE characters and delimeters
         If (letter >= MARATHI_UNICODE_StartNUMBER And letter <= MARATHI_UNICODE_EndNUMBER) Or _
                    (letter >= ChrW(8204) And letter <= ChrW(8205)) Or _
-                   (letter >= MARATHI_UNICODE_Start_NUMBER And letter <= MARATHI_UNICODE_End_NUMBER) Or _
+                   (letter >= MARATHI_UNICODE_DANDA And letter <= MARATHI_UNICODE_DOUBLE_DANDA) Or _
                    letter = ChrW(8377) Or letter = ChrW(700) Or _
                    letter = " "c Or letter = "("c Or letter = ")"c Or _
                    (letter >= ","c And letter <= ";"c) Or letter = "_"c Or _
