@@ -923,7 +923,7 @@ Public Class Dictionary
                                 strIndic = objLoad.UnicodeToIscii(strIndic)
                                 ' Each new entry becomes one line, English=converted Marathi,
                                 ' ending in CR LF, with both sides trimmed.
-                                strTemp = strTemp & strEnglish.Trim & "=" & strIndic.Trim & vbCr & Chr(10).ToString
+                                strTemp = strTemp & strEnglish.Trim & "=" & strIndic.Trim & vbCrLf
                                 iCnt = iCnt + 1
                                 lbl_ToolStripStatus1.ForeColor = Color.Blue
                             ElseIf (existingMarathiWord.Trim <> strIndic.Trim And strIndic.Trim <> Nothing) Then
@@ -935,7 +935,7 @@ Public Class Dictionary
                             lbl_ToolStripStatus1.Text = "Not a unicode string.        Processing..."
                             ' Rejected rows are kept with " = " between the pair for the log. The
                             ' status text is the only sign of them during the loop.
-                            strNonUnicode = strNonUnicode & strEnglish & " = " & strIndic & vbCr & Chr(10).ToString
+                            strNonUnicode = strNonUnicode & strEnglish & " = " & strIndic & vbCrLf
                         End If
 
                     End If

@@ -24,7 +24,7 @@ Public Class LoadDictionary
     ''' CRLF. Fields initialize in declaration order, so strBuilder must stay declared above these
     ''' fields.
     ''' </summary>
-    Public strarrEng As String = "eed1" + Microsoft.VisualBasic.vbCr + ((ChrW(10).ToString)) + strBuilder.ToString.Trim 'store all indic chars in strarray
+    Public strarrEng As String = "eed1" + vbCrLf + strBuilder.ToString.Trim 'store all indic chars in strarray
     Public iCount As Integer
     ''' <summary>
     ''' Set by the Excel import before it converts a row.
@@ -34,7 +34,7 @@ Public Class LoadDictionary
     Private strBackupPath As String = AppDomain.CurrentDomain.BaseDirectory & "ParibhashaDict\Backup\"
 
     Private objConverter As New Converter
-    Private str As String = "eed1" + Microsoft.VisualBasic.vbCr + ((ChrW(10).ToString)) + strBuilder.ToString.Trim
+    Private str As String = "eed1" + vbCrLf + strBuilder.ToString.Trim
     Private idColumn As DataColumn
 
     Public Function LoadFile(ByVal dictName As Object) As Integer
@@ -71,7 +71,7 @@ Public Class LoadDictionary
                 ' The decrypted text is "eed1", CRLF, then one "English=Indic" line per entry,
                 ' each ending in CRLF. Splitting on CRLF leaves an empty last element, which the
                 ' loop below stops before.
-                strarr = strarrEng.Split({Microsoft.VisualBasic.vbCr + ((ChrW(10).ToString))}, StringSplitOptions.None)
+                strarr = strarrEng.Split({vbCrLf}, StringSplitOptions.None)
 
                 For j As Integer = 0 To strarr.Length - 2
                     strEng = strarr(j)
@@ -251,7 +251,7 @@ Public Class LoadDictionary
         Try
 
 
-            Dim strImport() As String = ImportString.Split({Microsoft.VisualBasic.vbCr + ((ChrW(10).ToString))}, StringSplitOptions.None)
+            Dim strImport() As String = ImportString.Split({vbCrLf}, StringSplitOptions.None)
             Dim arr() As String
             Dim Row As Data.DataRow
 
@@ -341,7 +341,7 @@ Public Class LoadDictionary
     Public Sub UpdateDict(ByVal dictName As Object)
 
         strDictionaryPath = AppDomain.CurrentDomain.BaseDirectory & "ParibhashaDict\"
-        Dim str As String = "eed1" + Microsoft.VisualBasic.vbCr + ((ChrW(10).ToString))
+        Dim str As String = "eed1" + vbCrLf
         Dim sw As StreamWriter
         For Each row As Data.DataRow In dtWordList.Rows          'get all words into str
 
@@ -349,7 +349,7 @@ Public Class LoadDictionary
                 ' This is the layout LoadFile parses: "eed1" + CRLF, then each entry followed by
                 ' CRLF. No row may be in the Deleted state here, since reading Item on one throws.
                 ' DeleteRecord calls AcceptChanges, so none remain.
-                str = str & row.Item(0).ToString & "=" & row.Item(1).ToString & vbCr & (ChrW(10).ToString)
+                str = str & row.Item(0).ToString & "=" & row.Item(1).ToString & vbCrLf
 
             End If
 
