@@ -685,11 +685,11 @@ Public Class Dictionary
         Try
 
             If SaveDictionary.ShowDialog() = DialogResult.OK Then
-                res = System.IO.Path.GetExtension(SaveDictionary.FileName.ToString)
-                If (System.IO.File.Exists(strSourceFile) And res.ToString.ToLower = ".dct") Then
+                res = System.IO.Path.GetExtension(SaveDictionary.FileName)
+                If (System.IO.File.Exists(strSourceFile) And res.ToLower = ".dct") Then
                     If String.Compare(Path.GetFullPath(SaveDictionary.FileName), Path.GetFullPath(strSourceFile), True) <> 0 Then
                         System.IO.File.Delete(SaveDictionary.FileName)
-                        System.IO.File.Copy(strSourceFile, SaveDictionary.FileName.ToString())
+                        System.IO.File.Copy(strSourceFile, SaveDictionary.FileName)
                     End If
                     MessageBox.Show("Dictionary Exported Successfully.", "Paribhasha kosh", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
@@ -819,7 +819,6 @@ Public Class Dictionary
         Dim iCnt As Integer = 0
         Dim retValue As Boolean
         Dim splitindex As Integer
-        Dim validEngWord As Boolean
         Dim strTemp As String = ""
         Dim existingMarathiWord As String
         ' Reset for each import, since the Timer1 bands are computed from it.
@@ -835,7 +834,7 @@ Public Class Dictionary
             dlgOpenExcelDialog.Filter = "Excel files (*.xls)|*.xls|All files (*.*)|*.*"
             dlgOpenExcelDialog.FileName = "*.xls"
             If dlgOpenExcelDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
-                strExtn = System.IO.Path.GetExtension(dlgOpenExcelDialog.FileName.ToString)
+                strExtn = System.IO.Path.GetExtension(dlgOpenExcelDialog.FileName)
                 strfilename = dlgOpenExcelDialog.FileName
                 ' Takes the text after the last path separator ("\" on Windows, "/" elsewhere). For
                 ' "C:\data\Legal.xls" LastIndexOf gives 7, so Mid starts at position 9 and yields
@@ -1007,7 +1006,7 @@ Public Class Dictionary
 
                 ErrorLog.AppendLine("Non Unicode entry in excel file :")
                 ErrorLog.AppendLine("= = = = = = = = = = = = = = = = = = = = = = =")
-                ErrorLog.AppendLine(txtName.ToString)
+                ErrorLog.AppendLine(txtName)
                 ErrorLog.AppendLine()
                 Using outfile As New StreamWriter((mydocpath & "\" & "LOG_NonUnicode.txt"))
                     outfile.Write(ErrorLog.ToString)

@@ -89,7 +89,7 @@ Public Class LoadDictionary
                         ' Each entry needs an "=", otherwise arr(1) throws and the whole load ends
                         ' in the error message. Text after a second "=" is dropped.
                         arr = Split(strEng, "=")
-                        dtWordList.Rows.Add(arr(0).ToString.Trim, arr(1).ToString.Trim)
+                        dtWordList.Rows.Add(arr(0).Trim, arr(1).Trim)
                     End If
                 Next
                 iCount = dtWordList.Rows.Count
@@ -157,7 +157,6 @@ Public Class LoadDictionary
             ' compare against that string.
             If retStr.Length = 0 Then Return "Null"
 
-            Dim builder As New StringBuilder((retStr.Length * 4))
             Dim str As String = Me.objConverter.Iscii2Uni(retStr, "DV")
             str = str.Replace("$", "'")
             Return str
@@ -261,11 +260,11 @@ Public Class LoadDictionary
             For index As Integer = 0 To strImport.Length - 2
 
                 arr = Split(strImport(index), "=")
-                Row = dtWordList.Rows.Find(arr(0).ToString.Trim)
+                Row = dtWordList.Rows.Find(arr(0).Trim)
                 If Row Is Nothing Then
                     ' Unlike InsertRecord, imported terms are not lowercased and the Indic text is
                     ' not passed through UnicodeToIscii.
-                    dtWordList.Rows.Add(arr(0).ToString.Trim, arr(1).ToString.Trim)
+                    dtWordList.Rows.Add(arr(0).Trim, arr(1).Trim)
                 End If
 
             Next
@@ -288,7 +287,7 @@ Public Class LoadDictionary
 
 
             For Each rows As Data.DataRow In dtWordList.Rows
-                If rows.Item(0).ToString.ToLower = strEng.ToString.ToLower Then
+                If rows.Item(0).ToString.ToLower = strEng.ToLower Then
                     ' A row that was never accepted is removed from the collection by Delete at
                     ' once, so the loop must stop right after. An accepted row is only marked
                     ' Deleted until AcceptChanges below.
@@ -312,7 +311,6 @@ Public Class LoadDictionary
     Public Sub WriteTable(ByVal dt As DataTable, ByVal str As String)
         'Now rewrite whole file
         Try
-            Dim iCount As Integer = 0
             Dim arr() As Object
             Using sw As New StreamWriter(str, False, System.Text.Encoding.Default)
 
@@ -368,13 +366,13 @@ Public Class LoadDictionary
         'method for updating single word in the dictionary
         Dim Row As Data.DataRow
         ' The lookup uses the lowercased term, matching how InsertRecord stores keys.
-        Row = dtWordList.Rows.Find(strEng.ToLower.ToString)
+        Row = dtWordList.Rows.Find(strEng.ToLower)
 
         If Not Row Is Nothing Then
 
             ' The replacement is stored in ISCII, the form ReturnWord converts from.
             strRep = UnicodeToIscii(strRep)
-            Row("Indic") = strRep.ToString
+            Row("Indic") = strRep
             dtWordList.AcceptChanges()
             flag = False
             bDictUpdate = True
@@ -382,13 +380,11 @@ Public Class LoadDictionary
 
             Return True
         Else
-            Dim newstr As String = ""
             Return False
         End If
     End Function
     Public Function UnicodeToIscii(ByVal strIndic As String) As String
-        strIndic = objConverter.Uni2Iscii(strIndic)
-        Return strIndic
+        Return objConverter.Uni2Iscii(strIndic)
     End Function
     Public Sub Createbackup(ByVal dictName As Object)
         strDictionaryPath = AppDomain.CurrentDomain.BaseDirectory & "ParibhashaDict\"
