@@ -30,7 +30,7 @@ Public Class StartTests
     Public Sub StartWithNoKoshShowsAnEmptyDictionary()
         Run(Sub()
                 File.Delete(Dict & "Personal.dct")
-                ' Where the load fails, the window closes and asks to exit.
+                ' Disposing the window closes it, which asks to exit.
                 Answers.Enqueue("Yes")
                 Using form As Dictionary = StartForm()
                     Assert.Equal("Dictionary is empty.", Part(form, "lbl_ToolStripStatus1").Text)

@@ -8,7 +8,7 @@ Imports System.Threading
 
 ''' <summary>
 ''' Runs all form work on one STA thread, since the form's constructor takes a named mutex and
-''' keeps it, and answers the dialogs that stand in a job's way as a user would.
+''' keeps it, and answers the dialogs a test meets as a user would.
 ''' </summary>
 Public Module Ui
     Public ReadOnly Dict As String = AppDomain.CurrentDomain.BaseDirectory & "ParibhashaDict/"
